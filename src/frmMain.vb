@@ -457,7 +457,7 @@ Public Class frmMain
             FileStream = New System.IO.FileStream(toFile, IO.FileMode.Create)
 
             ' Write the uncompressed file to disk.
-            FileStream.Write(decompressedBytes, 0, totalByesRead - 1)
+            FileStream.Write(decompressedBytes, 0, totalByesRead)
             FileStream.Flush()
 
         Catch ex As ApplicationException
@@ -742,7 +742,7 @@ Public Class frmMain
             btnEN.ForeColor = Color.FromKnownColor(KnownColor.ActiveCaption)
             btnCZ.ForeColor = Color.FromKnownColor(KnownColor.InactiveCaption)
             btnEN.ImageIndex = 0
-            btnCZ.ImageIndex = 4
+            btnCZ.ImageIndex = 3
 
             Me.Text = " Setup - " & appName & " " & appVer
 
