@@ -1,0 +1,132 @@
+Public Class WizardTests
+
+#Region "Language"
+
+    <Fact>
+    Public Sub OpensOnTheLanguagePageWithBothFlagsAndTheIcon()
+        Using w As New Wizard
+            w.Open()
+            Assert.Same(w.Form.tbpLingua, w.Form.TabControl.SelectedTab)
+            Assert.True(w.Form.btnEN.Visible And w.Form.btnCZ.Visible)
+            Assert.Equal(4, w.Form.imgLingua.Images.Count)
+            Assert.NotNull(w.Form.btnEN.Image)
+            ' In English the Czech button shows its black-and-white flag.
+            Assert.Equal(3, w.Form.btnCZ.ImageIndex)
+            Assert.NotNull(w.Form.btnCZ.Image)
+            Assert.Equal(IconBytes(Global.InstalatorSpace.My.Resources.InIcon), IconBytes(w.Form.Icon))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CzechLoadsTheCzechLicenceWithTheProductName()
+        Using w As New Wizard
+            w.Open()
+            w.Form.btnCZ.PerformClick()
+            Assert.StartsWith(" Instalace - Harbor Tides 1.2.0", w.Form.Text)
+            Assert.StartsWith("LICEN", w.Form.txtLicense.Text)
+            Assert.Contains("Harbor Tides", w.Form.txtLicense.Text)
+            Assert.DoesNotContain("-appName-", w.Form.txtLicense.Text)
+        End Using
+    End Sub
+
+    Private Function IconBytes(ByVal Ikona As Drawing.Icon) As Byte()
+        Using pamet As New MemoryStream
+            Ikona.Save(pamet)
+            Return pamet.ToArray
+        End Using
+    End Function
+
+#End Region
+
+#Region "Welcome"
+
+    <Fact>
+    Public Sub WelcomeSaysWhenTheSameVersionIsInstalled()
+        Using w As New Wizard
+            w.PlaceInstalled(Path.Combine(Wizard.TestDir, "HarborTides.exe"))
+            w.Open()
+            w.ClickNext()
+            Assert.Contains("already on your computer", w.Form.lblWelcomeInfo.Text)
+            w.ClickNext()
+            Assert.Same(w.Form.tbpFolder, w.Form.TabControl.SelectedTab)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WelcomeLocksWhenANewerVersionIsInstalled()
+        Using w As New Wizard
+            ' xunit.core carries the file version 2.9.3, newer than the setup's 1.2.0.
+            w.PlaceInstalled(GetType(FactAttribute).Assembly.Location)
+            w.Open()
+            w.ClickNext()
+            Assert.Contains("can NOT replace new version 2.9.3", w.Form.lblWelcomeInfo.Text)
+            Assert.False(w.Form.btnNext.Visible)
+            w.Form.TabControl.SelectedIndex = 2
+            Assert.Same(w.Form.tbpWelcome, w.Form.TabControl.SelectedTab)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WelcomeLinksMissingPrerequisites()
+        Using w As New Wizard
+            w.Open()
+            w.ClickNext()
+            Assert.True(w.Form.llbFramework.Visible)
+            Assert.True(w.Form.llbSQL.Visible)
+            Assert.Contains(".NET Framework 4.8", w.Form.llbFramework.Text)
+            Assert.Contains("SQL Server Compact 3.5", w.Form.llbSQL.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WelcomeHidesTheLinksWhenPrerequisitesAreInstalled()
+        Using w As New Wizard
+            Registry.LocalMachine.CreateSubKey(Wizard.UninstallKey & "Test .NET Framework").SetValue("DisplayName", "Microsoft .NET Framework 4.8")
+            Registry.LocalMachine.CreateSubKey(Wizard.UninstallKey & "Test SQL Server Compact").SetValue("DisplayName", "Microsoft SQL Server Compact 3.5 SP2 ENU")
+            w.Open()
+            w.ClickNext()
+            Assert.False(w.Form.llbFramework.Visible)
+            Assert.False(w.Form.llbSQL.Visible)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "License"
+
+    <Fact>
+    Public Sub NextWaitsForTheLicenceToBeAccepted()
+        Using w As New Wizard
+            w.Open()
+            w.ClickNext(3)
+            Assert.Same(w.Form.tbpLicense, w.Form.TabControl.SelectedTab)
+            Assert.False(w.Form.btnNext.Enabled)
+            w.Form.chkLicense.Checked = True
+            Assert.True(w.Form.btnNext.Enabled)
+            w.Form.chkLicense.Checked = False
+            Assert.False(w.Form.btnNext.Enabled)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Install"
+
+    <Fact>
+    Public Sub InstallsEveryFileByteForByteAndReportsIt()
+        Using w As New Wizard
+            w.Install()
+            For Each soubor As String In {"HarborTides.exe", "Tides.csv", "Help\Readme.txt", "Uninstall.exe"}
+                Dim zdroj As String = Path.Combine(Wizard.TestDir, If(soubor = "HarborTides.exe", "", "Payload"), Path.GetFileName(soubor))
+                Dim cil As String = w.InstallFolder & "\" & soubor
+                Assert.Equal(File.ReadAllBytes(zdroj), File.ReadAllBytes(cil))
+                Assert.Contains(cil, w.Form.txtInstall.Text)
+            Next soubor
+            ' OnlyRemove files are not installed.
+            Assert.False(File.Exists(w.InstallFolder & "\Settings.ini"))
+        End Using
+    End Sub
+
+#End Region
+
+End Class
