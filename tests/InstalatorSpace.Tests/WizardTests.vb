@@ -23,7 +23,7 @@ Public Class WizardTests
             w.Open()
             w.Form.btnCZ.PerformClick()
             Assert.StartsWith(" Instalace - Harbor Tides 1.2.0", w.Form.Text)
-            Assert.StartsWith("LICEN", w.Form.txtLicense.Text)
+            Assert.Contains("UJEDN", w.Form.txtLicense.Text)
             Assert.Contains("Harbor Tides", w.Form.txtLicense.Text)
             Assert.DoesNotContain("-appName-", w.Form.txtLicense.Text)
         End Using
