@@ -50,13 +50,14 @@ Namespace MSjogren.Samples.ShellLink.VB
                 Dim basePath() As Byte = System.Text.Encoding.Default.GetBytes(Path & vbNullChar)
                 Dim headerSize As Integer = &H1C
                 Dim volumeSize As Integer = &H11
-                w.Write(headerSize + volumeSize + basePath.Length + 1)
+                Dim suffixOffset As Integer = headerSize + volumeSize + basePath.Length
+                w.Write(suffixOffset + 1)       ' LinkInfoSize
                 w.Write(headerSize)
                 w.Write(1)                      ' VolumeIDAndLocalBasePath
                 w.Write(headerSize)             ' VolumeIDOffset
                 w.Write(headerSize + volumeSize) ' LocalBasePathOffset
                 w.Write(0)                      ' CommonNetworkRelativeLinkOffset
-                w.Write(headerSize + volumeSize + basePath.Length) ' CommonPathSuffixOffset
+                w.Write(suffixOffset)           ' CommonPathSuffixOffset
                 w.Write(volumeSize)
                 w.Write(3)                      ' DRIVE_FIXED
                 w.Write(0)                      ' DriveSerialNumber

@@ -23,10 +23,12 @@ Public Class ShortcutTests
     ''' description in UTF-16.
     ''' </summary>
     Private Sub AssertShortcut(ByVal Link As String, ByVal Target As String, ByVal Folder As String)
-        Dim bajty As String = Text.Encoding.GetEncoding(28591).GetString(File.ReadAllBytes(Link))
-        Assert.Contains(Text.Encoding.GetEncoding(28591).GetString(Text.Encoding.Default.GetBytes(Target & vbNullChar)), bajty)
+        ' Latin-1 turns each byte into one character, so byte runs can be searched as text.
+        Dim latin1 As Text.Encoding = Text.Encoding.GetEncoding(28591)
+        Dim bajty As String = latin1.GetString(File.ReadAllBytes(Link))
+        Assert.Contains(latin1.GetString(Text.Encoding.Default.GetBytes(Target & vbNullChar)), bajty)
         For Each retezec As String In {Folder, "The tide table of your harbour"}
-            Assert.Contains(Text.Encoding.GetEncoding(28591).GetString(Text.Encoding.Unicode.GetBytes(retezec)), bajty)
+            Assert.Contains(latin1.GetString(Text.Encoding.Unicode.GetBytes(retezec)), bajty)
         Next retezec
     End Sub
 
