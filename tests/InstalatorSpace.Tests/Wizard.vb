@@ -41,14 +41,16 @@ Public Class Wizard
 
     ''' <summary>
     ''' Language, welcome, destination and licence, then Install; returns when the installation
-    ''' has ended and Next is enabled again.
+    ''' has ended and Next is enabled again. WhileInstalling runs right after Install is clicked.
     ''' </summary>
-    Public Sub Install()
+    Public Sub Install(Optional ByVal WhileInstalling As Action = Nothing)
         Open()
         Form.btnEN.PerformClick()
         ClickNext(3)
         Form.chkLicense.Checked = True
-        ClickNext()
+        ' No message is pumped before WhileInstalling, so the installation cannot have ended.
+        Form.btnNext.PerformClick()
+        If WhileInstalling IsNot Nothing Then WhileInstalling()
         Dim konec As Date = Now.AddMinutes(1)
         Do Until Form.btnNext.Enabled
             Assert.True(Now < konec, "The installation did not end within a minute.")
@@ -56,6 +58,26 @@ Public Class Wizard
             Threading.Thread.Sleep(20)
         Loop
     End Sub
+
+    ''' <summary>
+    ''' Closes the wizard as its close box does. A quit question is answered No, so the wizard
+    ''' stays; returns whether one was asked.
+    ''' </summary>
+    Public Function CloseAsUser() As Boolean
+        Dim otazka As Boolean
+        Using hodiny As New Timer With {.Interval = 200}
+            AddHandler hodiny.Tick, Sub()
+                                         For Each okno As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot Form).ToList
+                                             otazka = True
+                                             okno.DialogResult = DialogResult.No
+                                         Next okno
+                                     End Sub
+            hodiny.Start()
+            Form.Close()
+            Application.DoEvents()
+        End Using
+        Return otazka
+    End Function
 
     ''' <summary>
     ''' Puts the file where a previous installation left the main program, and records that
@@ -67,6 +89,14 @@ Public Class Wizard
         Using klic As RegistryKey = Registry.LocalMachine.CreateSubKey(UninstallKey & "HarborTides")
             klic.SetValue("InstallLocation", InstallFolder)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Records .NET Framework 4.8 and SQL Server Compact 3.5 among the uninstall entries.
+    ''' </summary>
+    Public Sub PlacePrerequisites()
+        Registry.LocalMachine.CreateSubKey(UninstallKey & "Test .NET Framework").SetValue("DisplayName", "Microsoft .NET Framework 4.8")
+        Registry.LocalMachine.CreateSubKey(UninstallKey & "Test SQL Server Compact").SetValue("DisplayName", "Microsoft SQL Server Compact 3.5 SP2 ENU")
     End Sub
 
     ''' <summary>

@@ -38,6 +38,26 @@ Public Class WizardTests
 
 #End Region
 
+#Region "NextBack"
+
+    <Fact>
+    Public Sub TabClicksAndBackFollowThePageRules()
+        Using w As New Wizard
+            w.Open()
+            w.Form.TabControl.SelectedIndex = 4
+            Assert.Same(w.Form.tbpLingua, w.Form.TabControl.SelectedTab)
+            w.ClickNext()
+            w.Form.TabControl.SelectedIndex = 3
+            Assert.Same(w.Form.tbpLicense, w.Form.TabControl.SelectedTab)
+            Assert.Equal("Install", w.Form.btnNext.Text)
+            Assert.False(w.Form.btnNext.Enabled)
+            w.Form.btnBack.PerformClick()
+            Assert.Same(w.Form.tbpFolder, w.Form.TabControl.SelectedTab)
+        End Using
+    End Sub
+
+#End Region
+
 #Region "Welcome"
 
     <Fact>
@@ -81,12 +101,46 @@ Public Class WizardTests
     <Fact>
     Public Sub WelcomeHidesTheLinksWhenPrerequisitesAreInstalled()
         Using w As New Wizard
-            Registry.LocalMachine.CreateSubKey(Wizard.UninstallKey & "Test .NET Framework").SetValue("DisplayName", "Microsoft .NET Framework 4.8")
-            Registry.LocalMachine.CreateSubKey(Wizard.UninstallKey & "Test SQL Server Compact").SetValue("DisplayName", "Microsoft SQL Server Compact 3.5 SP2 ENU")
+            w.PlacePrerequisites()
             w.Open()
             w.ClickNext()
             Assert.False(w.Form.llbFramework.Visible)
             Assert.False(w.Form.llbSQL.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithoutAdminRightsTheWizardStopsAtWelcomeAndClosesWithoutAsking()
+        Using w As New Wizard
+            ' A user in no role, so no administrator.
+            Threading.Thread.CurrentPrincipal = New Security.Principal.GenericPrincipal(New Security.Principal.GenericIdentity("user"), {})
+            w.Open()
+            w.ClickNext()
+            Assert.False(w.Form.btnNext.Visible)
+            Assert.True(w.Form.lblWelcomeStop.Visible)
+            w.Form.btnBack.PerformClick()
+            Assert.True(w.Form.btnNext.Visible)
+            Assert.False(w.CloseAsUser())
+            Assert.True(w.Form.IsDisposed)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Folder"
+
+    <Fact>
+    Public Sub AnUnwritableDestinationRefusesTheLicenceTabAndInstall()
+        Using w As New Wizard
+            ' No file can be created in /proc, so the destination's write probe fails.
+            Environment.SetEnvironmentVariable("ProgramFiles", "/proc")
+            w.Open()
+            w.ClickNext(2)
+            w.Form.TabControl.SelectedIndex = 3
+            Assert.Same(w.Form.tbpFolder, w.Form.TabControl.SelectedTab)
+            w.ClickNext()
+            w.Form.chkLicense.Checked = True
+            Assert.False(w.Form.btnNext.Enabled)
         End Using
     End Sub
 
@@ -124,6 +178,34 @@ Public Class WizardTests
             Next soubor
             ' OnlyRemove files are not installed.
             Assert.False(File.Exists(w.InstallFolder & "\Settings.ini"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheWizardCannotBeClosedWhileInstalling()
+        Using w As New Wizard
+            w.Install(Sub()
+                          Assert.False(w.CloseAsUser())
+                          Assert.False(w.Form.IsDisposed)
+                      End Sub)
+            Assert.True(File.Exists(w.InstallFolder & "\Uninstall.exe"))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Finish"
+
+    <Fact>
+    Public Sub CompletionOffersTheDownloadPagesOnlyWhilePrerequisitesAreMissing()
+        Using w As New Wizard
+            w.Install()
+            Assert.Equal("Open download page for .NET Framework and SQL Server Compact", w.Form.chkRun.Text)
+        End Using
+        Using w As New Wizard
+            w.PlacePrerequisites()
+            w.Install()
+            Assert.Equal("Run newly installed program.", w.Form.chkRun.Text)
         End Using
     End Sub
 
