@@ -16,7 +16,7 @@ Public Class frmMain
     Private misFramework As String
     Private misSQL As String
 
-    Private NR As String = ControlChars.Lf & ControlChars.Cr
+    Private NR As String = ControlChars.Cr & ControlChars.Lf
 
     Private ZJShareMem As New mySharedMemory
     Private freeByte, appByte As Long
@@ -62,7 +62,7 @@ Public Class frmMain
         If UBound(Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)) > 0 Then End
 
         With FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location)
-            Me.lblMadeBy.Text = lblMadeBy.Text & " " & .FileMajorPart & "." & .FileMinorPart & .FileBuildPart
+            Me.lblMadeBy.Text = lblMadeBy.Text & " " & .FileMajorPart & "." & .FileMinorPart & "." & .FileBuildPart
         End With
 
         Me.Icon = My.Resources.InIcon
@@ -460,9 +460,9 @@ Public Class frmMain
             FileStream.Write(decompressedBytes, 0, totalByesRead)
             FileStream.Flush()
 
-        Catch ex As ApplicationException
-            Dim MyException As ApplicationException = ex
-            Dim zprava As String = Str(IIf(defLge, "Přístup odmítnut do umístění ", "Access denied to path ")) & toFile
+        Catch ex As Exception When TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is IO.IOException
+            Dim MyException As Exception = ex
+            Dim zprava As String = IIf(defLge, "Přístup odmítnut do umístění ", "Access denied to path ") & toFile
             MessageBox.Show(zprava, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
@@ -996,6 +996,14 @@ Public Class frmMain
         btnNext.Enabled = True
         ' Konec 0 brings back the quit prompt now that the worker has finished.
         Konec = 0
+        ' An install that stopped partway shows its error and leaves Next off, so the wizard can
+        ' only be closed.
+        If e.Error IsNot Nothing Then
+            btnNext.Enabled = False
+            SetText(IIf(defLge, "Instalace se nezdařila.", "Installation failed."))
+            MessageBox.Show(e.Error.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         ' Prerequisites are checked again after installation. If some are still missing, the Run
         ' box is turned into opening the download pages, and Tag "FW" tells FinishSetup to do so.
         checkFramework()

@@ -40,10 +40,11 @@ Public Class Wizard
     End Sub
 
     ''' <summary>
-    ''' Language, welcome, destination and licence, then Install; returns when the installation
-    ''' has ended and Next is enabled again. WhileInstalling runs right after Install is clicked.
+    ''' Language, welcome, destination and licence, then Install; returns how many messages were
+    ''' shown (each answered No) by the time the installation has ended. WhileInstalling runs
+    ''' right after Install is clicked.
     ''' </summary>
-    Public Sub Install(Optional ByVal WhileInstalling As Action = Nothing)
+    Public Function Install(Optional ByVal WhileInstalling As Action = Nothing) As Integer
         Open()
         Form.btnEN.PerformClick()
         ClickNext(3)
@@ -52,31 +53,42 @@ Public Class Wizard
         Form.btnNext.PerformClick()
         If WhileInstalling IsNot Nothing Then WhileInstalling()
         Dim konec As Date = Now.AddMinutes(1)
-        Do Until Form.btnNext.Enabled
-            Assert.True(Now < konec, "The installation did not end within a minute.")
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
+        Return AnswerMessages(Sub()
+                                  Do While Form.bgwInstall.IsBusy
+                                      Assert.True(Now < konec, "The installation did not end within a minute.")
+                                      Application.DoEvents()
+                                      Threading.Thread.Sleep(20)
+                                  Loop
+                              End Sub)
+    End Function
 
     ''' <summary>
     ''' Closes the wizard as its close box does. A quit question is answered No, so the wizard
     ''' stays; returns whether one was asked.
     ''' </summary>
     Public Function CloseAsUser() As Boolean
-        Dim otazka As Boolean
+        Return AnswerMessages(Sub()
+                                  Form.Close()
+                                  Application.DoEvents()
+                              End Sub) > 0
+    End Function
+
+    ''' <summary>
+    ''' Runs Steps while a timer answers No to every message box; returns how many were shown.
+    ''' </summary>
+    Public Function AnswerMessages(ByVal Steps As Action) As Integer
+        Dim zpravy As New HashSet(Of Form)
         Using hodiny As New Timer With {.Interval = 200}
             AddHandler hodiny.Tick, Sub()
                                          For Each okno As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot Form).ToList
-                                             otazka = True
+                                             zpravy.Add(okno)
                                              okno.DialogResult = DialogResult.No
                                          Next okno
                                      End Sub
             hodiny.Start()
-            Form.Close()
-            Application.DoEvents()
+            Steps()
         End Using
-        Return otazka
+        Return zpravy.Count
     End Function
 
     ''' <summary>

@@ -192,6 +192,26 @@ Public Class WizardTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AFileThatCannotBeWrittenIsReportedAndAFailedInstallIsNotShownAsDone()
+        Using w As New Wizard
+            ' A folder stands where the readme goes, so that one file cannot be created.
+            Directory.CreateDirectory(w.InstallFolder & "\Help\Readme.txt")
+            Assert.Equal(1, w.Install())
+            Assert.True(w.Form.btnNext.Enabled)
+            Assert.True(File.Exists(w.InstallFolder & "\Uninstall.exe"))
+        End Using
+        Using w As New Wizard
+            ' A file stands where the Help folder goes, so the install stops at the readme.
+            Directory.CreateDirectory(w.InstallFolder)
+            File.WriteAllText(w.InstallFolder & "\Help", "")
+            Assert.Equal(1, w.Install())
+            Assert.False(w.Form.btnNext.Enabled)
+            Assert.Equal("Installation failed.", w.Form.lblInstall.Text)
+            Assert.True(w.CloseAsUser())
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Finish"
