@@ -102,7 +102,7 @@ Public Class frmMain
         ' Only the drive letter is used, e.g. "C" from "C:\Program Files".
         freeByte = New IO.DriveInfo(Strings.Left(defDir, 1)).TotalFreeSpace
 
-        measuareSpace()
+        measureSpace()
 
         'Zkontroluje, že všechny soubory obsahují jméno a příponu
         Dim resources() As String = [Assembly].GetExecutingAssembly().GetManifestResourceNames()
@@ -438,17 +438,17 @@ Public Class frmMain
             Dim decompressedBytes(fileSize + 100) As Byte
 
             ' Read the file from the GZipStream
-            Dim totalByesRead As Integer = 0, _
+            Dim totalBytesRead As Integer = 0, _
                 bytesRead As Integer = 0
 
             Do
                 'Read decompressed content and save it the more byte array
                 bytesRead = UncompressionStream.Read(decompressedBytes, _
-                                                     totalByesRead, _
+                                                     totalBytesRead, _
                                                      100)
                 If bytesRead = 0 Then Exit Do
 
-                totalByesRead += bytesRead
+                totalBytesRead += bytesRead
 
             Loop
 
@@ -457,7 +457,7 @@ Public Class frmMain
             FileStream = New System.IO.FileStream(toFile, IO.FileMode.Create)
 
             ' Write the uncompressed file to disk.
-            FileStream.Write(decompressedBytes, 0, totalByesRead)
+            FileStream.Write(decompressedBytes, 0, totalBytesRead)
             FileStream.Flush()
 
         Catch ex As Exception When TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is IO.IOException
@@ -894,7 +894,7 @@ Public Class frmMain
 
             freeByte = New IO.DriveInfo(Strings.Left(defDir, 1)).TotalFreeSpace
 
-            measuareSpace()
+            measureSpace()
         End If
     End Sub
 
@@ -902,7 +902,7 @@ Public Class frmMain
     ''' NoSpace is set both for too little space and for an unwritable folder; it gates Next and tab
     ''' clicks.
     ''' </summary>
-    Private Sub measuareSpace()
+    Private Sub measureSpace()
         Dim zprava As String
         NoSpace = False
 
