@@ -99,9 +99,9 @@ Partial Class frmMain
     Private Sub AddToInstall()
         Dim zprava As String = IIf(defLge, "Program " & appName & " " & appVer & " byl nainstalován:", _
             appName & " " & appVer & " has been installed:")
-        For Each uloz As mySourceFiles In sFiles
-            If Not uloz.OnlyRemove Then zprava &= NR & uloz.Destination
-        Next uloz
+        For Each sourceFile As mySourceFiles In sFiles
+            If Not sourceFile.OnlyRemove Then zprava &= NR & sourceFile.Destination
+        Next sourceFile
         AddText(zprava)
     End Sub
 

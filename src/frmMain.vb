@@ -106,30 +106,30 @@ Public Class frmMain
 
         'Zkontroluje, že všechny soubory obsahují jméno a příponu
         Dim resources() As String = [Assembly].GetExecutingAssembly().GetManifestResourceNames()
-        Dim uloz1 As mySourceFiles
-        Dim uloz2 As String
-        For Each uloz1 In sFiles
+        Dim sourceFile As mySourceFiles
+        Dim resourceName As String
+        For Each sourceFile In sFiles
             ' Size is counted in units of 1000 bytes, e.g. 80 for the uninstaller adds 80,000.
             ' OnlyRemove entries are counted too, because the addition comes before the check.
-            appByte += uloz1.Size * 1000
-            If Not uloz1.OnlyRemove Then
-                Dim pJe As Boolean = False
-                For Each uloz2 In resources
+            appByte += sourceFile.Size * 1000
+            If Not sourceFile.OnlyRemove Then
+                Dim found As Boolean = False
+                For Each resourceName In resources
                     ' Manifest names carry the "InstalatorSpace." prefix, so a real match is never
                     ' at index 0; a hit at 0 is rejected.
-                    If uloz2.IndexOf(uloz1.Name & "." & uloz1.Extension) > 0 Then
-                        pJe = True
+                    If resourceName.IndexOf(sourceFile.Name & "." & sourceFile.Extension) > 0 Then
+                        found = True
                         Exit For
                     End If
-                Next uloz2
+                Next resourceName
                 ' An empty name would match any resource ending in "." and the extension, so it is
                 ' forced to count as missing.
-                If (uloz1.Name = "") Then pJe = False
+                If (sourceFile.Name = "") Then found = False
                 ' This only warns; loading continues, and DecompressFile fails later for that
                 ' file.
-                If pJe = False Then MessageBox.Show("Missing source of file " & UCase(uloz1.Name & "." & uloz1.Extension) & ".zip", "Assembly Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If found = False Then MessageBox.Show("Missing source of file " & UCase(sourceFile.Name & "." & sourceFile.Extension) & ".zip", "Assembly Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
-        Next uloz1
+        Next sourceFile
 
         'Jestli je zadaná destinace, kam se instaluje
         Dim defFile As String = defDir & "\" & appSafeName & "." & sFiles(0).Extension
@@ -1040,7 +1040,7 @@ Public Class frmMain
                 End If
 
                 'cíl adresáře
-                Dim i As Boolean = IIf(sFiles(z).Destination = Environment.GetFolderPath(Environment.SpecialFolder.System), True, False)
+                Dim systemDll As Boolean = IIf(sFiles(z).Destination = Environment.GetFolderPath(Environment.SpecialFolder.System), True, False)
                 ' A Destination replaces the base folder entirely, and Folder is then added as a
                 ' subfolder.
                 If sFiles(z).Destination <> "" Then tmpFolder = sFiles(z).Destination
@@ -1055,7 +1055,7 @@ Public Class frmMain
                 sFiles(z).Destination = ToFile
 
                 'uninstall starých dll souborů
-                If i AndAlso IsFile(ToFile) Then
+                If systemDll AndAlso IsFile(ToFile) Then
                     ' A positive result means the bundled version is newer: the old DLL is
                     ' unregistered before it is overwritten.
                     If CompareVersions(GetVersion(ToFile), sFiles(z).Version) > 0 Then
@@ -1090,7 +1090,7 @@ Public Class frmMain
                     DecompressFile(CopyFile, ToFile)
 
                     'DLL regserver
-                    If i Then
+                    If systemDll Then
                         SetText(IIf(defLge, "Soubor " & CopyFile & " se registruje...", "File " & CopyFile & " is registering..."))
                         Dim Server As DllRegServer = New DllRegServer(ToFile)
                         Server.Register()
@@ -1159,8 +1159,8 @@ Public Class frmMain
         Dim linkCesta As String = Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\" & sCompany & "\" & appName & "\"
 
         If chkMenu.Checked Then
-            Dim vezek As New IO.DirectoryInfo(linkCesta)
-            vezek.Create()
+            Dim linkFolder As New IO.DirectoryInfo(linkCesta)
+            linkFolder.Create()
             For i = 0 To UBound(sFiles)
                 If LCase(sFiles(i).Extension) = "exe" And sFiles(i).OnlyRemove = False Then
                     ' Case 0 is tested first, so with a single file it is named appName. The last
