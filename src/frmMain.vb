@@ -189,7 +189,6 @@ Public Class frmMain
         misSQL = verSQL
 
         Dim i As Integer
-        Dim sortCount As String
         Dim rKey As String
         Dim ii As Integer
         Dim iz As Integer
@@ -197,8 +196,7 @@ Public Class frmMain
         'Vynulování
         For i = 0 To UBound(FW)
             FW(i).Installed = False
-            sortCount = FW(i).Version
-            Select Case sortCount
+            Select Case FW(i).Version
                 Case "2.0"
                     If WinName = "Vista" Or WinName = "7" Then FW(i).Installed = True
                 Case "3.5"
@@ -210,7 +208,7 @@ Public Class frmMain
             For ii = 0 To UBound(FW)
                 ' This is a substring test, so ".NET Framework 3.5" also matches names that carry
                 ' a service-pack suffix.
-                If clsNGSRegistry.QueryRegValue(4, Regstring & rKey, "DisplayName", "").Contains(".NET Framework " & FW(ii).Version.ToString) Then FW(ii).Installed = True
+                If clsNGSRegistry.QueryRegValue(4, Regstring & rKey, "DisplayName", "").Contains(".NET Framework " & FW(ii).Version) Then FW(ii).Installed = True
                 If verSQL <> "" Then
                     ' An empty verSQL means no SQL requirement, so misSQL stays empty.
                     If clsNGSRegistry.QueryRegValue(4, Regstring & rKey, "DisplayName", "").Contains("SQL Server Compact " & verSQL) Then misSQL = ""
@@ -310,8 +308,7 @@ Public Class frmMain
     End Function
 
     Public Function IsFile(ByVal Soubor As String) As Boolean
-        ' IsFile has not been assigned yet, so this returns False.
-        If Soubor = "" Then Return IsFile
+        If Soubor = "" Then Return False
         Try
             Dim infSoubor As IO.FileInfo
             infSoubor = New IO.FileInfo(Soubor)
@@ -374,13 +371,11 @@ Public Class frmMain
                 If infSoubor.Exists Then infSoubor.Delete()
 
             Catch ex As Exception
-                Dim myException As Exception
                 Dim otaz As String
 
-                myException = ex
                 otaz = IIf(defLge, "Některý ze spuštěných programů používá tento soubor.", "This file is used by some running application.")
 
-                If MessageBox.Show(myException.Message & NR & otaz, Me.Text, MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Cancel Then
+                If MessageBox.Show(ex.Message & NR & otaz, Me.Text, MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If
                 Continue Do
@@ -461,7 +456,6 @@ Public Class frmMain
             FileStream.Flush()
 
         Catch ex As Exception When TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is IO.IOException
-            Dim MyException As Exception = ex
             Dim zprava As String = IIf(defLge, "Přístup odmítnut do umístění ", "Access denied to path ") & toFile
             MessageBox.Show(zprava, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
